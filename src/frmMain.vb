@@ -271,7 +271,7 @@ Public Class frmMain
         callString = Label8.Text
 
         ' Use to get result file directly
-        WebBrowser1.Navigate("https://hamcall.net/call?username=" + username + "&password=" + password + "&rawlookup=1&callsign=" + callString + "&PROGRAM=Logger32")
+        WebBrowser1.Navigate(My.Settings.HamCallUrl + "?username=" + username + "&password=" + password + "&rawlookup=1&callsign=" + callString + "&PROGRAM=Logger32")
     End Sub
 #End Region
 #Region "WebBrowser1_DocumentCompleted"
