@@ -3,7 +3,8 @@
 // Navigation.Go(url) fetches the address off the user interface thread, then on that thread sets
 // the document and raises LoadFinished(url); Document.Body.InnerHTML is the reply text (the inside
 // of <body> for an HTML reply), decoded with the reply's charset. The layout and focus calls of
-// WinForms do nothing; members that nothing calls throw NotSupportedException.
+// WinForms do nothing, and so does Navigation.Reload, which WinForms calls whenever the form's
+// Enabled changes (a message box); members that nothing calls throw NotSupportedException.
 // C#, not Visual Basic: Visual Basic cannot declare the CreateNewWindow event (BC31084).
 using System;
 using System.Net;
@@ -29,8 +30,8 @@ namespace Mono.WebKit
             document = Dom<IDocument>.Create((name, args) => name == "get_Body" ? body : Dom<IElement>.Unsupported);
             navigation = Dom<INavigation>.Create((name, args) =>
             {
-                if (name != "Go" || !(args[0] is string)) return Dom<INavigation>.Unsupported;
-                Go((string)args[0]);
+                if (name == "Go" && args[0] is string) Go((string)args[0]);
+                else if (name != "Reload") return Dom<INavigation>.Unsupported;
                 return null;
             });
         }
