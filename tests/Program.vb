@@ -102,6 +102,17 @@ Public Class Program
         Assert.True(Eventually(Function() Main.TextBox1.Text <> ""))
     End Sub
 
+    ''' <summary>Of the fields only Name and Grid checked; Auto transfer and Overwrite off.</summary>
+    Public Shared Sub NameAndGridOnly()
+        OnUi(Sub()
+                 For Each box In {Main.CheckBox1, Main.CheckBox3, Main.CheckBox5, Main.CheckBox7, Main.CheckBox8, Main.CheckBox9}
+                     box.Checked = False
+                 Next
+                 Main.CheckBox10.Checked = True
+                 Main.CheckBox6.Checked = True
+             End Sub)
+    End Sub
+
     Public Shared Sub Credentials(username As String, password As String)
         OnUi(Sub()
                  Main.TextBox2.Text = username

@@ -74,13 +74,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub Job04_AutoTransferSendsTheCheckedFields()
         Fresh()
-        OnUi(Sub()
-                 For Each box In {Main.CheckBox1, Main.CheckBox5, Main.CheckBox7, Main.CheckBox8, Main.CheckBox9}
-                     box.Checked = False
-                 Next
-                 Main.CheckBox10.Checked = True
-                 Main.CheckBox6.Checked = True
-             End Sub)
+        NameAndGridOnly()
         Lookup("W1AW")
         Assert.Equal("", Received())
         OnUi(Sub() Main.CheckBox1.Checked = True)
@@ -92,13 +86,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub Job05_QsoUpdateLooksUpAndSendsTheUpdate()
         Fresh()
-        OnUi(Sub()
-                 For Each box In {Main.CheckBox1, Main.CheckBox3, Main.CheckBox5, Main.CheckBox7, Main.CheckBox8, Main.CheckBox9}
-                     box.Checked = False
-                 Next
-                 Main.CheckBox10.Checked = True
-                 Main.CheckBox6.Checked = True
-             End Sub)
+        NameAndGridOnly()
         Lookup("W1AW", "QsoUpdate")
         Assert.Equal(Color.LightGreen, OnUi(Function() Main.Button2.BackColor))
         Assert.Equal("", Received())
