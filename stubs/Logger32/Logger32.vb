@@ -81,12 +81,16 @@ Public Class Logger32
         Dim target = Control.FromHandle(hWnd)
         If target Is Nothing Then Return IntPtr.Zero
         If msg = WM_SETTEXT Then
-            Dim s = Marshal.PtrToStringAnsi(lParam)
-            target.Invoke(New Action(Sub() target.Text = s))
+            SetText(target, Marshal.PtrToStringAnsi(lParam))
             Return New IntPtr(1)
         End If
         Return CType(target.Invoke(New Func(Of IntPtr)(Function() Deliver(target, msg, wParam, lParam))), IntPtr)
     End Function
+
+    ''' <summary>WM_SETTEXT: sets the control's Text on the control's own thread.</summary>
+    Private Shared Sub SetText(target As Control, text As String)
+        target.Invoke(New Action(Sub() target.Text = text))
+    End Sub
 
     Private Shared Function Deliver(target As Control, msg As Integer, wParam As IntPtr, lParam As IntPtr) As IntPtr
         Dim args() As Object = {Message.Create(target.Handle, msg, wParam, lParam)}
@@ -119,7 +123,7 @@ Public Class Logger32
 
     Private Sub SendToClient(text As String, Optional notify As Boolean = False)
         If ClientText = IntPtr.Zero Then Return
-        Control.FromHandle(ClientText).Text = text
+        SetText(Control.FromHandle(ClientText), text)
         If notify Then PostMessage(Client, Link, New IntPtr(109), IntPtr.Zero)
     End Sub
 
