@@ -1,11 +1,12 @@
 #!/usr/bin/env bash
-# Installs what is missing (mono-complete, xvfb, xauth), builds the program and its stand-ins into
-# out/, starts the HamCall stand-in and points the program's lookup address at it, then:
+# Installs what is missing (mono-complete, xvfb, xauth, and fonts-liberation, whose Liberation Sans
+# has the metrics of the forms' Arial), builds the program and its stand-ins into out/, starts the
+# HamCall stand-in and points the program's lookup address at it, then:
 #   ./run.sh start   runs the program on $DISPLAY
 #   ./run.sh test    runs the tests under xvfb-run and ends with "N passed, N failed"
 set -euo pipefail
 cd "$(dirname "$0")"
-missing=$(for p in mono-complete xvfb xauth; do dpkg -s $p >/dev/null 2>&1 || echo $p; done)
+missing=$(for p in mono-complete xvfb xauth fonts-liberation; do dpkg -s $p >/dev/null 2>&1 || echo $p; done)
 if [ -n "$missing" ]; then
     apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
 fi

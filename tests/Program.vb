@@ -88,14 +88,10 @@ Public Class Program
              End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Logger32 sends the callsign with one of its buttons; waits until the HamCall reply is handled.
-    ''' The last text from Logger32 is emptied first, since the same text again changes nothing.
-    ''' </summary>
+    ''' <summary>Logger32 sends the callsign with one of its buttons; waits until the HamCall reply is handled.</summary>
     Public Shared Sub Lookup(callsign As String, Optional button As String = "SendCall")
         OnUi(Sub()
                  Main.TextBox1.Text = ""
-                 Main.RichTextBox1.Text = ""
                  Logger32("CallBox").Text = callsign
                  CType(Logger32(button), Button).PerformClick()
              End Sub)

@@ -87,9 +87,15 @@ Public Class Logger32
         Return CType(target.Invoke(New Func(Of IntPtr)(Function() Deliver(target, msg, wParam, lParam))), IntPtr)
     End Function
 
-    ''' <summary>WM_SETTEXT: sets the control's Text on the control's own thread.</summary>
+    ''' <summary>
+    ''' WM_SETTEXT: sets the control's Text on the control's own thread. As on Windows, the control
+    ''' reports every text set, also one equal to its text: the empty text goes first, then the text.
+    ''' </summary>
     Private Shared Sub SetText(target As Control, text As String)
-        target.Invoke(New Action(Sub() target.Text = text))
+        target.Invoke(New Action(Sub()
+                                     target.Text = ""
+                                     target.Text = text
+                                 End Sub))
     End Sub
 
     Private Shared Function Deliver(target As Control, msg As Integer, wParam As IntPtr, lParam As IntPtr) As IntPtr
