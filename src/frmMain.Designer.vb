@@ -715,7 +715,7 @@ Partial Class frmMain
         MaximizeBox = False
         Name = "frmMain"
         ShowInTaskbar = False
-        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Text = "Lookup_HamCall"
         TopMost = True
         ContextMenuStrip1.ResumeLayout(False)

@@ -517,7 +517,7 @@ Public Class frmMain
         ' Only one- or two-digit lengths are parsed. posFrom points at '<', so the first digit is
         ' at posFrom+6. A '>' at posFrom+7 means a single digit and data at posFrom+8. Otherwise
         ' the data starts at posFrom+9.
-        If InStr(TextBox1.Text, "<Call:     ") <> 0 Then
+        If InStr(TextBox1.Text, "<CALL:") <> 0 Then
             posFrom = InStr(TextBox1.Text, "<CALL:")
 
             If Mid(TextBox1.Text, posFrom + 7, 1) = ">" Then
@@ -726,7 +726,7 @@ Public Class frmMain
         frmAddr.TextBox1.Text = strMailingAddr
         frmAddr.Show()
         ' The address is also put on the clipboard for label printing.
-        Clipboard.SetText(frmAddr.TextBox1.Text)
+        If frmAddr.TextBox1.Text <> "" Then Clipboard.SetText(frmAddr.TextBox1.Text)
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
@@ -759,6 +759,7 @@ Public Class frmMain
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim strCheck3 As String
         'Build full adif message
+        stemp = ""
         CreateADIF()
         If CheckBox3.Checked = True Then
             ' The Overwrite box sets APP_OVERWRITE to 1 or 0. The fields are wrapped as one update

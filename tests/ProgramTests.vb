@@ -21,6 +21,9 @@ Public Class ProgramTests
         Dim before = OnUi(Function() Main.CheckBox5.Checked)
         Click(Main.CheckBox5)
         Assert.Equal(Not before, OnUi(Function() s.CheckedIOTA))
+        ' The mailing address (job 10) before any lookup, which only this first test can reach: the form opens empty.
+        OnUi(Sub() Main.MailingAddrForLabelPrintingToolStripMenuItem.PerformClick())
+        Assert.Equal("", OnUi(Function() Application.OpenForms.OfType(Of frmAddr).Single().TextBox1.Text))
     End Sub
 
     <Fact>
@@ -97,6 +100,11 @@ Public Class ProgramTests
         Lookup("W1AW", "QsoUpdate")
         OnUi(Sub() Main.Button2.PerformClick())
         Assert.StartsWith("<APP_QSO_UPDATE:0><APP_OVERWRITE:1>1<NAME: 4>John", Received())
+        ' Name unchecked after an earlier send: nothing of that send is left in front.
+        OnUi(Sub() Main.CheckBox10.Checked = False)
+        Lookup("W1AW", "QsoUpdate")
+        OnUi(Sub() Main.Button2.PerformClick())
+        Assert.Equal("<APP_QSO_UPDATE:0><APP_OVERWRITE:1>1<GRIDSQUARE: 6>FN31pr<EOR>", Received())
     End Sub
 
     <Fact>
