@@ -5,13 +5,13 @@ Imports Xunit.Abstractions
 Imports Xunit.Sdk
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-<Assembly: TestCaseOrderer("LookupHamCall.Tests.ByName", "LookupHamCall.Tests")>
+<Assembly: TestCaseOrderer("LookupHamCall.Tests.InWrittenOrder", "LookupHamCall.Tests")>
 
-''' <summary>The tests run in the order of their names, which follow the jobs; closing the program comes last.</summary>
-Public Class ByName
+''' <summary>The tests run in the order they are written; closing the program comes last.</summary>
+Public Class InWrittenOrder
     Implements ITestCaseOrderer
     Public Function OrderTestCases(Of TTestCase As ITestCase)(testCases As IEnumerable(Of TTestCase)) As IEnumerable(Of TTestCase) Implements ITestCaseOrderer.OrderTestCases
-        Return testCases.OrderBy(Function(t) t.TestMethod.Method.Name)
+        Return testCases.OrderBy(Function(t) CType(t.TestMethod.Method, IReflectionMethodInfo).MethodInfo.MetadataToken)
     End Function
 End Class
 

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Threading
 Imports LookupHamCall.Tests.Program
 
-''' <summary>One test a job of the program, in the order of the jobs, with Logger32, HamCall and the browser engine played by the stand-ins.</summary>
+''' <summary>The program's tests, run in the order they are written, with Logger32, HamCall and the browser engine played by the stand-ins.</summary>
 Public Class ProgramTests
     Implements IClassFixture(Of Program)
 
@@ -10,7 +10,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job01_MainFormOpensWithItsSettings()
+    Public Sub MainFormOpensWithItsSettings()
         Assert.Same(Main, OnUi(Function() Lookup_HamCall.My.MyProject.Application.ApplicationContext.MainForm))
         Dim s = Lookup_HamCall.My.MySettings.Default
         OnUi(Sub()
@@ -21,20 +21,20 @@ Public Class ProgramTests
         Dim before = OnUi(Function() Main.CheckBox5.Checked)
         Click(Main.CheckBox5)
         Assert.Equal(Not before, OnUi(Function() s.CheckedIOTA))
-        ' The mailing address (job 10) before any lookup, which only this first test can reach: the form opens empty.
+        ' The mailing address before any lookup, which only this first test can reach: the form opens empty.
         OnUi(Sub() Main.MailingAddrForLabelPrintingToolStripMenuItem.PerformClick())
         Assert.Equal("", OnUi(Function() Application.OpenForms.OfType(Of frmAddr).Single().TextBox1.Text))
     End Sub
 
     <Fact>
-    Public Sub Job02a_ConnectsToLogger32()
+    Public Sub ConnectsToLogger32()
         Assert.True(Eventually(Function() Main.Label4.BackColor = Color.LightGreen))
         Assert.Equal("Logger32 1", OnUi(Function() Main.Label4.Text))
         Assert.True(Eventually(Function() Logger32TextBoxhWnd = Logger32("Received").Handle AndAlso RadioInUse = "Using Radio 1"))
     End Sub
 
     <Fact>
-    Public Sub Job02b_RejectedMessageMakesItTryTheNext()
+    Public Sub RejectedMessageMakesItTryTheNext()
         Environment.SetEnvironmentVariable("LOGGER32_BUSY", "1")
         OnUi(Sub() ConnectTologger32())
         Assert.True(Eventually(Function() Main.Label4.Text = "Logger32 2" AndAlso Connected))
@@ -42,7 +42,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job02c_AllFiveRejectedIsTooBusy()
+    Public Sub AllFiveRejectedIsTooBusy()
         Environment.SetEnvironmentVariable("LOGGER32_BUSY", "5")
         OnUi(Sub() ConnectTologger32())
         Assert.True(Eventually(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Text = "Too busy")))
@@ -55,7 +55,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job03a_LookupShowsTheFieldsOfAUSStation()
+    Public Sub LookupShowsTheFieldsOfAUSStation()
         Fresh()
         Lookup("W1AW")
         OnUi(Sub()
@@ -67,7 +67,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job03b_LookupElsewhereShowsFullNameAndProvince()
+    Public Sub LookupElsewhereShowsFullNameAndProvince()
         Fresh()
         Lookup("VE2XYZ")
         OnUi(Sub() Assert.Equal({"Marie Tremblay", "NA-128", "FN46ku", "", "", "QC", "Québec", "Canada", "Direct", ""},
@@ -75,7 +75,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job04_AutoTransferSendsTheCheckedFields()
+    Public Sub AutoTransferSendsTheCheckedFields()
         Fresh()
         NameAndGridOnly()
         Lookup("W1AW")
@@ -87,7 +87,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job05_QsoUpdateLooksUpAndSendsTheUpdate()
+    Public Sub QsoUpdateLooksUpAndSendsTheUpdate()
         Fresh()
         NameAndGridOnly()
         Lookup("W1AW", "QsoUpdate")
@@ -108,7 +108,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job06_EndOfRecordClearsAfterOneSecondUnlessAnUpdateWaits()
+    Public Sub EndOfRecordClearsAfterOneSecondUnlessAnUpdateWaits()
         Fresh()
         Lookup("W1AW")
         OnUi(Sub() CType(Logger32("LogQso"), Button).PerformClick())
@@ -121,7 +121,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job07_ClickOnAFieldSendsThatField()
+    Public Sub ClickOnAFieldSendsThatField()
         Fresh()
         Lookup("W1AW")
         Click(Main.Label12)
@@ -133,7 +133,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job08_ClickOnTheCallsignClears()
+    Public Sub ClickOnTheCallsignClears()
         Fresh()
         Lookup("W1AW")
         Click(Main.Label8)
@@ -141,7 +141,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job09_SetupHamCallAppliesNewCredentials()
+    Public Sub SetupHamCallAppliesNewCredentials()
         Fresh()
         OnUi(Sub() Main.ToolStripMenuItem1.PerformClick())
         Assert.Equal(370, OnUi(Function() Main.Height))
@@ -158,7 +158,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job10_MailingAddressOpensFrmAddrAndTheClipboard()
+    Public Sub MailingAddressOpensFrmAddrAndTheClipboard()
         Fresh()
         Lookup("W1AW")
         OnUi(Sub() Main.MailingAddrForLabelPrintingToolStripMenuItem.PerformClick())
@@ -172,7 +172,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job11_LookupErrorsAreShown()
+    Public Sub LookupErrorsAreShown()
         Fresh()
         Lookup("K9ZZZ")
         Assert.Equal({"Callsign not found", ""}, OnUi(Function() New String() {Main.Label11.Text, Main.Label9.Text}))
@@ -186,7 +186,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job12_ControlButtonsReachLogger32()
+    Public Sub ControlButtonsReachLogger32()
         Fresh()
         OnUi(Sub()
                  Main.sndText.Text = "hello"
@@ -200,7 +200,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Job13_ClosingDisconnectsClosesFrmAddrAndSavesSettings()
+    Public Sub ClosingDisconnectsClosesFrmAddrAndSavesSettings()
         Fresh()
         OnUi(Sub() Main.MailingAddrForLabelPrintingToolStripMenuItem.PerformClick())
         Dim address = OnUi(Function() Application.OpenForms.OfType(Of frmAddr).Single())
