@@ -205,15 +205,11 @@ Public Class frmMain
     End Sub
 
     Private Sub Timer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer.Tick
-        Dim windowname As String
-        Dim name As String
         ' After a rejection, WndProc sets the interval to rejectRetry, so later ticks take the
         ' retry branches below instead of this discovery branch.
         If Timer.Interval = isLogger32There Then
-            ' pass a null windowname, window name 'Logger32'
-            windowname = vbNullString
-            name = "Logger32"
-            L32hWnd = FindWindow(windowname, name)
+            ' pass a null class name, window name 'Logger32'
+            L32hWnd = FindWindow(vbNullString, "Logger32")
             ' Leaving here skips the Timer.Enabled = False at the end, so the timer keeps polling
             ' until Logger32 appears.
             If L32hWnd = 0 Then
@@ -223,8 +219,7 @@ Public Class frmMain
             Me.Text = "Found Logger32 "
             Timer.Enabled = False
 
-            name = "Logger32 1"
-            L32Msg = RegisterWindowMessage(name)
+            L32Msg = RegisterWindowMessage("Logger32 1")
             tBuffer = "Logger32 1"
             PostMessage(L32hWnd, L32Msg, 1, GhW)
         ElseIf L32Msg = RegisterWindowMessage("Logger32 1") Then
@@ -757,18 +752,15 @@ Public Class frmMain
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim strCheck3 As String
         'Build full adif message
         stemp = ""
         CreateADIF()
         If CheckBox3.Checked = True Then
             ' The Overwrite box sets APP_OVERWRITE to 1 or 0. The fields are wrapped as one update
             ' record ending in <EOR>.
-            strCheck3 = "<APP_QSO_UPDATE:0><APP_OVERWRITE:1>1"
-            stemp = strCheck3 & stemp & "<EOR>"
+            stemp = "<APP_QSO_UPDATE:0><APP_OVERWRITE:1>1" & stemp & "<EOR>"
         Else
-            strCheck3 = "<APP_QSO_UPDATE:0><APP_OVERWRITE:1>0"
-            stemp = strCheck3 & stemp & "<EOR>"
+            stemp = "<APP_QSO_UPDATE:0><APP_OVERWRITE:1>0" & stemp & "<EOR>"
         End If
         If Len(stemp) > 0 And Logger32TextBoxhWnd <> 0 Then SendMessage(Logger32TextBoxhWnd, 12, 0&, stemp)
         AppActivate("Logger32")
