@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 ''' <summary>
 ''' State shared with frmMain for the link to Logger32, and the user32 entry points it uses.
 ''' </summary>
-Module Module1
+Module Logger32Link
     Public L32Msg As Integer                ' registered message that Logger32 is being asked on
     Public L32hWnd As IntPtr                ' Logger32's main window
     Public Logger32TextBoxhWnd As IntPtr    ' Logger32's text window for WM_SETTEXT
